@@ -1,5 +1,3 @@
-Imports System.Xml.Serialization
-
 Imports ZalvaRen.Cimera.Common
 
 ''' <summary>
