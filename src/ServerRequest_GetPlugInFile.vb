@@ -16,7 +16,7 @@ Public Class ServerRequest_GetPlugInFile
     End Sub
 
     Public Overrides Function DBAccessRequired() As ServerRequest.DBAccessLevel
-        ' Unlike the other requests here, which ask for Read, fetching a plug-in needs no
+        ' Unlike the other query requests, which ask for Read, fetching a plug-in needs no
         ' database access.
         Return DBAccessLevel.None
     End Function
